@@ -83,6 +83,17 @@ sealed class Bench : IDisposable
         return shown;
     }
 
+    // The recorder sends text; once it has arrived, DataReceived is raised as the host would.
+    public void Send(string text)
+    {
+        Recorder.Write(text);
+        while (On(() => Form.SerialPort1.BytesToRead) < text.Length)
+        {
+            Thread.Sleep(20);
+        }
+        Launcher.RaiseDataReceived(Form.SerialPort1);
+    }
+
     // What has arrived at the recorder's end since the last call.
     public string Received()
     {

@@ -1,3 +1,4 @@
+using System.IO;
 using System.IO.Ports;
 using System.Linq;
 using System.Text;
@@ -83,6 +84,47 @@ public class Form1Tests
             bench.On(() => bench.Form.TextBox1.Text = "AB1");
             Assert.Empty(bench.Click(bench.Form.Button2));
             Assert.Equal(":AB1\r\n", bench.Received());
+        }
+    }
+
+    [Fact]
+    public void ReceivedLinesShowInTheBox()
+    {
+        using (var bench = new Bench())
+        {
+            Connect(bench);
+            bench.Send("12.5 mm\r\n");
+            bench.Send("13.0 mm\r\n");
+            Assert.Equal("12.5 mm\r\n13.0 mm\r\n", bench.On(() => bench.Form.RcvTextBox.Text));
+        }
+    }
+
+    [Fact]
+    public void LogFileMirrorsTheBoxUntilStoppedOrDisconnected()
+    {
+        using (var bench = new Bench())
+        {
+            Form1 form = bench.Form;
+            string file = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() + ".log");
+            Connect(bench);
+            bench.Send("before\r\n");
+            Assert.Matches(@"^\d{14}\.log$", Assert.Single(bench.Click(form.Button4, file)));
+            Assert.Equal(file, form.FileName);
+            Assert.Equal("", bench.On(() => form.RcvTextBox.Text));
+            bench.Send("first\r\n");
+            bench.Send("second\r\n");
+            Assert.Equal("first\r\nsecond\r\n", File.ReadAllText(file));
+
+            bench.Click(form.Button4);
+            bench.Send("third\r\n");
+            Assert.Equal("first\r\nsecond\r\n", File.ReadAllText(file));
+            Assert.Equal("データ保存", bench.On(() => form.Button4.Text));
+
+            bench.Click(form.Button4, file);
+            Assert.Equal(1, form.FileWrite);
+            bench.Click(form.Button3);
+            Assert.Equal(0, form.FileWrite);
+            File.Delete(file);
         }
     }
 

@@ -73,6 +73,15 @@ NotInheritable Class Bench
         Return shown
     End Function
 
+    ' The recorder sends text; once it has arrived, DataReceived is raised as the host would.
+    Public Sub Send(text As String)
+        Recorder.Write(text)
+        While [On](Function() Form.SerialPort1.BytesToRead) < text.Length
+            Thread.Sleep(20)
+        End While
+        Launcher.RaiseDataReceived(Form.SerialPort1)
+    End Sub
+
     ' What has arrived at the recorder's end since the last call.
     Public Function Received() As String
         Thread.Sleep(300)

@@ -1,3 +1,4 @@
+Imports System.IO
 Imports System.IO.Ports
 Imports System.Text
 Imports ValtaVo
@@ -70,6 +71,43 @@ Public Class Form1Tests
             bench.On(Sub() bench.Form.TextBox1.Text = "AB1")
             Assert.Empty(bench.Click(bench.Form.Button2))
             Assert.Equal(":AB1" & vbCrLf, bench.Received())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReceivedTextShowsInTheBox()
+        Using bench As New Bench()
+            Connect(bench)
+            bench.Send("12.5 mm" & vbCrLf)
+            bench.Send("13.0 mm" & vbCrLf)
+            Assert.Equal("12.5 mm" & vbCrLf & "13.0 mm" & vbCrLf, bench.On(Function() bench.Form.RcvTextBox.Text))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LogFileMirrorsTheBoxUntilStoppedOrDisconnected()
+        Using bench As New Bench()
+            Dim form As Form1 = bench.Form
+            Dim file As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".log")
+            Connect(bench)
+            bench.Send("before" & vbCrLf)
+            Assert.Matches("^\d{14}\.log$", Assert.Single(bench.Click(form.Button4, file)))
+            Assert.Equal(file, form.FileName)
+            Assert.Equal("", bench.On(Function() form.RcvTextBox.Text))
+            bench.Send("first" & vbCrLf)
+            bench.Send("second" & vbCrLf)
+            Assert.Equal("first" & vbCrLf & "second" & vbCrLf, IO.File.ReadAllText(file))
+
+            bench.Click(form.Button4)
+            bench.Send("third" & vbCrLf)
+            Assert.Equal("first" & vbCrLf & "second" & vbCrLf, IO.File.ReadAllText(file))
+            Assert.Equal("データ保存", bench.On(Function() form.Button4.Text))
+
+            bench.Click(form.Button4, file)
+            Assert.Equal(1, form.FileWrite)
+            bench.Click(form.Button3)
+            Assert.Equal(0, form.FileWrite)
+            IO.File.Delete(file)
         End Using
     End Sub
 
