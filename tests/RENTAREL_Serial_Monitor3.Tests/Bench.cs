@@ -15,7 +15,7 @@ sealed class Bench : IDisposable
 {
     static int count;
     public readonly string PortName = "/dev/ttyUSB" + (200 + Interlocked.Increment(ref count));
-    public readonly SerialPort Recorder;
+    readonly SerialPort recorder;
     public Form1 Form { get; private set; }
     readonly string recorderName;
     readonly Process socat;
@@ -30,8 +30,8 @@ sealed class Bench : IDisposable
         {
             Thread.Sleep(20);
         }
-        Recorder = new SerialPort(recorderName);
-        Recorder.Open();
+        recorder = new SerialPort(recorderName);
+        recorder.Open();
         var shown = new ManualResetEventSlim();
         ui = new Thread(() =>
         {
@@ -86,7 +86,7 @@ sealed class Bench : IDisposable
     // The recorder sends text; once it has arrived, DataReceived is raised as the host would.
     public void Send(string text)
     {
-        Recorder.Write(text);
+        recorder.Write(text);
         while (On(() => Form.SerialPort1.BytesToRead) < text.Length)
         {
             Thread.Sleep(20);
@@ -99,14 +99,14 @@ sealed class Bench : IDisposable
     {
         Thread.Sleep(300);
         // Mono's ReadExisting waits for data when none is there.
-        return Recorder.BytesToRead == 0 ? "" : Recorder.ReadExisting();
+        return recorder.BytesToRead == 0 ? "" : recorder.ReadExisting();
     }
 
     public void Dispose()
     {
         Form.Invoke((Action)Form.Close);
         ui.Join();
-        Recorder.Close();
+        recorder.Close();
         socat.Kill();
         socat.WaitForExit();
         RemoveLinks();

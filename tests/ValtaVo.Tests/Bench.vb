@@ -12,7 +12,7 @@ NotInheritable Class Bench
 
     Private Shared count As Integer
     Public ReadOnly PortName As String = "/dev/ttyUSB" & (100 + Interlocked.Increment(count))
-    Public ReadOnly Recorder As SerialPort
+    Private ReadOnly recorder As SerialPort
     Public Property Form As Form1
     Private ReadOnly recorderName As String
     Private ReadOnly socat As Process
@@ -25,8 +25,8 @@ NotInheritable Class Bench
         While Not File.Exists(PortName) OrElse Not File.Exists(recorderName)
             Thread.Sleep(20)
         End While
-        Recorder = New SerialPort(recorderName)
-        Recorder.Open()
+        recorder = New SerialPort(recorderName)
+        recorder.Open()
         Dim shown As New ManualResetEventSlim()
         ui = New Thread(Sub()
                             Form = New Form1()
@@ -75,7 +75,7 @@ NotInheritable Class Bench
 
     ' The recorder sends text; once it has arrived, DataReceived is raised as the host would.
     Public Sub Send(text As String)
-        Recorder.Write(text)
+        recorder.Write(text)
         While [On](Function() Form.SerialPort1.BytesToRead) < text.Length
             Thread.Sleep(20)
         End While
@@ -86,13 +86,13 @@ NotInheritable Class Bench
     Public Function Received() As String
         Thread.Sleep(300)
         ' Mono's ReadExisting waits for data when none is there.
-        Return If(Recorder.BytesToRead = 0, "", Recorder.ReadExisting())
+        Return If(recorder.BytesToRead = 0, "", recorder.ReadExisting())
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         [On](Sub() Form.Close())
         ui.Join()
-        Recorder.Close()
+        recorder.Close()
         socat.Kill()
         socat.WaitForExit()
         RemoveLinks()
