@@ -170,6 +170,11 @@ namespace RENTAREL_Serial_Monitor3
             }
             else
             {
+                if (ComboBox1.SelectedItem == null)
+                {
+                    Interaction.MsgBox("シリアルポートが選択されていません。", MsgBoxStyle.OkOnly);
+                    return;
+                }
 
                 // ポート名
                 SerialPort1.PortName = ComboBox1.SelectedItem.ToString();

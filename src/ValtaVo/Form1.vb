@@ -104,6 +104,10 @@ Public Class Form1
                 FileWrite = 0
             End If
         Else
+            If ComboBox1.SelectedItem Is Nothing Then
+                MsgBox("シリアルポートが選択されていません。")
+                Exit Sub
+            End If
             'ポート名、転送速度、パリティなどを設定する
             SerialPort1.PortName = ComboBox1.SelectedItem.ToString  '選択されているポート名
             ' The three radio buttons are exclusive. If none is checked, BaudRate keeps its

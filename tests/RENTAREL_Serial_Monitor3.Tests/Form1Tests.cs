@@ -57,6 +57,10 @@ public class Form1Tests
             bench.Click(form.Button3);
             Assert.False(port.IsOpen);
             Assert.Equal("接続", bench.On(() => form.Button3.Text));
+
+            bench.On(() => { form.ComboBox1.Items.Clear(); return 0; });
+            Assert.Equal(new[] { "シリアルポートが選択されていません。" }, bench.Click(form.Button3));
+            Assert.False(port.IsOpen);
         }
     }
 

@@ -48,6 +48,10 @@ Public Class Form1Tests
             bench.Click(form.Button3)
             Assert.False(port.IsOpen)
             Assert.Equal("接続", bench.On(Function() form.Button3.Text))
+
+            bench.On(Sub() form.ComboBox1.Items.Clear())
+            Assert.Equal({"シリアルポートが選択されていません。"}, bench.Click(form.Button3))
+            Assert.False(port.IsOpen)
         End Using
     End Sub
 
