@@ -306,16 +306,15 @@ namespace RENTAREL_Serial_Monitor3
 
             try
             {
-                if (SerialPort1.BytesToRead != 0)
+                while (SerialPort1.BytesToRead != 0)
                 {
-                    // ReadLine waits for the "\r\n" set as NewLine. A partial line left in the
-                    // buffer stays there until its terminator arrives, and further lines already
-                    // buffered wait for the next DataReceived event.
+                    // ReadLine waits for the "\r\n" set as NewLine, so a partial line is read once
+                    // its terminator arrives. Every line already buffered is read in this event.
                     string data = SerialPort1.ReadLine();
-                    // DataReceived runs on a worker thread, so the text box is only touched
-                    // through Invoke on the UI thread. Invoke blocks until the line has been shown
-                    // and, when logging, written to the file.
-                    this.Invoke(new Delegate_RcvDataToTextBox(RcvDataToTextBox), new object[] { data });
+                    // DataReceived runs on a worker thread, so the text box is only touched on the
+                    // UI thread. BeginInvoke does not wait for it, so Close on the UI thread cannot
+                    // wait on this handler while the handler waits on the UI thread.
+                    this.BeginInvoke(new Delegate_RcvDataToTextBox(RcvDataToTextBox), new object[] { data });
                 }
             }
             catch (Exception ex)

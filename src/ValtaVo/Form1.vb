@@ -216,7 +216,8 @@ Public Class Form1
                 '受信した文字列を読み込む
                 Dim data As String = SerialPort1.ReadExisting()
                 'TextBoxに追記する
-                Me.Invoke(New Delegate_RcvDataToTextBox(AddressOf RcvDataToTextBox), data)
+                ' BeginInvoke does not wait for the UI thread, so Close there cannot wait on this handler.
+                Me.BeginInvoke(New Delegate_RcvDataToTextBox(AddressOf RcvDataToTextBox), data)
             End If
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -83,7 +83,8 @@ sealed class Bench : IDisposable
         return shown;
     }
 
-    // The recorder sends text; once it has arrived, DataReceived is raised as the host would.
+    // The recorder sends text; once it has arrived, DataReceived is raised as the host would, and
+    // the UI thread is waited for until it has shown what the handler handed it.
     public void Send(string text)
     {
         recorder.Write(text);
@@ -92,6 +93,7 @@ sealed class Bench : IDisposable
             Thread.Sleep(20);
         }
         Launcher.RaiseDataReceived(Form.SerialPort1);
+        On(() => 0);
     }
 
     // What has arrived at the recorder's end since the last call.

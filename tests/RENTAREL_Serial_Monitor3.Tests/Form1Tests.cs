@@ -99,7 +99,8 @@ public class Form1Tests
             Connect(bench);
             bench.Send("12.5 mm\r\n");
             bench.Send("13.0 mm\r\n");
-            Assert.Equal("12.5 mm\r\n13.0 mm\r\n", bench.On(() => bench.Form.RcvTextBox.Text));
+            bench.Send("13.5 mm\r\n14.0 mm\r\n");
+            Assert.Equal("12.5 mm\r\n13.0 mm\r\n13.5 mm\r\n14.0 mm\r\n", bench.On(() => bench.Form.RcvTextBox.Text));
         }
     }
 

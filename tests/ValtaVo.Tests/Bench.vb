@@ -73,13 +73,15 @@ NotInheritable Class Bench
         Return shown
     End Function
 
-    ' The recorder sends text; once it has arrived, DataReceived is raised as the host would.
+    ' The recorder sends text; once it has arrived, DataReceived is raised as the host would, and
+    ' the UI thread is waited for until it has shown what the handler handed it.
     Public Sub Send(text As String)
         recorder.Write(text)
         While [On](Function() Form.SerialPort1.BytesToRead) < text.Length
             Thread.Sleep(20)
         End While
         Launcher.RaiseDataReceived(Form.SerialPort1)
+        [On](Function() 0)
     End Sub
 
     ' What has arrived at the recorder's end since the last call.
