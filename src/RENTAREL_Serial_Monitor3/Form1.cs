@@ -450,12 +450,11 @@ namespace RENTAREL_Serial_Monitor3
                     catch (Exception ex)
                     {
                         Interaction.MsgBox(ex.Message, MsgBoxStyle.OkOnly);
+                        return;
                     }
                 }
 
 
-                // The button turns green and PrintFlag is set even when WriteLine threw, because
-                // the catch only shows a message.
                 Button5.Text = "印字中";
                 Button5.BackColor = System.Drawing.Color.Green;
                 PrintFlag = 1;
@@ -483,6 +482,7 @@ namespace RENTAREL_Serial_Monitor3
                         catch (Exception ex)
                         {
                             Interaction.MsgBox(ex.Message, MsgBoxStyle.OkOnly);
+                            return;
                         }
                     }
                 }
@@ -522,6 +522,7 @@ namespace RENTAREL_Serial_Monitor3
                     catch (Exception ex)
                     {
                         Interaction.MsgBox(ex.Message, MsgBoxStyle.OkOnly);
+                        return;
                     }
                 }
 
@@ -574,6 +575,7 @@ namespace RENTAREL_Serial_Monitor3
                     catch (Exception ex)
                     {
                         Interaction.MsgBox(ex.Message, MsgBoxStyle.OkOnly);
+                        return;
                     }
                 }
 
@@ -607,12 +609,17 @@ namespace RENTAREL_Serial_Monitor3
                 {
                     string send_string = ":\\";
 
-                    // Unlike the buttons, this send has no try/catch, so a write failure here is
-                    // not caught.
                     if (SerialPort1.IsOpen == true)
                     {
-                        SerialPort1.NewLine = "\r\n";
-                        SerialPort1.WriteLine(send_string);
+                        try
+                        {
+                            SerialPort1.NewLine = "\r\n";
+                            SerialPort1.WriteLine(send_string);
+                        }
+                        catch (Exception ex)
+                        {
+                            Interaction.MsgBox(ex.Message, MsgBoxStyle.OkOnly);
+                        }
                     }
                 }
             }
@@ -636,8 +643,15 @@ namespace RENTAREL_Serial_Monitor3
 
                     if (SerialPort1.IsOpen == true)
                     {
-                        SerialPort1.NewLine = "\r\n";
-                        SerialPort1.WriteLine(send_string);
+                        try
+                        {
+                            SerialPort1.NewLine = "\r\n";
+                            SerialPort1.WriteLine(send_string);
+                        }
+                        catch (Exception ex)
+                        {
+                            Interaction.MsgBox(ex.Message, MsgBoxStyle.OkOnly);
+                        }
                     }
                 }
             }
@@ -658,8 +672,15 @@ namespace RENTAREL_Serial_Monitor3
                     string send_string = ":^";
                     if (SerialPort1.IsOpen == true)
                     {
-                        SerialPort1.NewLine = "\r\n";
-                        SerialPort1.WriteLine(send_string);
+                        try
+                        {
+                            SerialPort1.NewLine = "\r\n";
+                            SerialPort1.WriteLine(send_string);
+                        }
+                        catch (Exception ex)
+                        {
+                            Interaction.MsgBox(ex.Message, MsgBoxStyle.OkOnly);
+                        }
                     }
                 }
             }
@@ -681,8 +702,15 @@ namespace RENTAREL_Serial_Monitor3
                     string send_string = ":_";
                     if (SerialPort1.IsOpen == true)
                     {
-                        SerialPort1.NewLine = "\r\n";
-                        SerialPort1.WriteLine(send_string);
+                        try
+                        {
+                            SerialPort1.NewLine = "\r\n";
+                            SerialPort1.WriteLine(send_string);
+                        }
+                        catch (Exception ex)
+                        {
+                            Interaction.MsgBox(ex.Message, MsgBoxStyle.OkOnly);
+                        }
                     }
                 }
             }
