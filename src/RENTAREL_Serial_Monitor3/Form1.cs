@@ -125,7 +125,7 @@ namespace RENTAREL_Serial_Monitor3
             @string = TextBox1.Text;
             // An empty comment is rejected here, so at least one character always follows the ":"
             // prefix.
-            if (Conversions.ToString(@string) == "")
+            if (@string == "")
             {
                 Interaction.MsgBox("コメント（半角英大文字，数字など）を入力してください。", MsgBoxStyle.OkOnly);
                 return;
