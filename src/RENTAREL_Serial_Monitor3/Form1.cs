@@ -89,11 +89,11 @@ namespace RENTAREL_Serial_Monitor3
                 return;
             }
 
-            string @string;
+            string send_string;
             // The cut mark is a fixed command. The check below never returns for a literal, and
             // the same pattern repeats in the other senders.
-            @string = ":*";
-            if (string.IsNullOrEmpty(@string))
+            send_string = ":*";
+            if (string.IsNullOrEmpty(send_string))
             {
                 return;
             }
@@ -104,7 +104,7 @@ namespace RENTAREL_Serial_Monitor3
                     // NewLine is set again before every write, so each command ends in "\r\n"
                     // whatever NewLine was before.
                     SerialPort1.NewLine = "\r\n";
-                    SerialPort1.WriteLine(@string);
+                    SerialPort1.WriteLine(send_string);
                 }
                 catch (Exception ex)
                 {
@@ -121,11 +121,11 @@ namespace RENTAREL_Serial_Monitor3
                 return;
             }
 
-            string @string;
-            @string = TextBox1.Text;
+            string send_string;
+            send_string = TextBox1.Text;
             // An empty comment is rejected here, so at least one character always follows the ":"
             // prefix.
-            if (@string == "")
+            if (send_string == "")
             {
                 Interaction.MsgBox("コメント（半角英大文字，数字など）を入力してください。", MsgBoxStyle.OkOnly);
                 return;
@@ -133,8 +133,8 @@ namespace RENTAREL_Serial_Monitor3
             else
             {
                 // Comment lines use the same ":" prefix as the other commands.
-                @string = ":" + @string;
-                if (string.IsNullOrEmpty(@string))
+                send_string = ":" + send_string;
+                if (string.IsNullOrEmpty(send_string))
                 {
                     return;
                 }
@@ -143,7 +143,7 @@ namespace RENTAREL_Serial_Monitor3
                     try
                     {
                         SerialPort1.NewLine = "\r\n";
-                        SerialPort1.WriteLine(@string);
+                        SerialPort1.WriteLine(send_string);
                     }
                     catch (Exception ex)
                     {
