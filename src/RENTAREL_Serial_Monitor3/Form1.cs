@@ -56,7 +56,7 @@ namespace RENTAREL_Serial_Monitor3
                 // COMポートを選択肢に追加するコード
                 ComboBox1.Items.Add(port);
             }
-            if ((ComboBox1.Items.Count > 0))
+            if (ComboBox1.Items.Count > 0)
             {
                 ComboBox1.SelectedIndex = 0;
             }
@@ -265,7 +265,7 @@ namespace RENTAREL_Serial_Monitor3
                 sfd.CheckPathExists = true;
 
                 //ダイアログを表示する。
-                if ((sfd.ShowDialog() == System.Windows.Forms.DialogResult.OK))
+                if (sfd.ShowDialog() == System.Windows.Forms.DialogResult.OK)
                 {
                     //ファイルへの書き込み開始
                     FileName = sfd.FileName;
@@ -329,7 +329,7 @@ namespace RENTAREL_Serial_Monitor3
         private void RcvDataToTextBox(string data)
         {
             //受信データを表示
-            if ((data != null))
+            if (data != null)
             {
                 RcvTextBox.AppendText(data);
                 RcvTextBox.AppendText("\r\n");
