@@ -88,9 +88,6 @@ Public Class Form1
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        Dim bps, flowc As String
-        bps = ComboBox1.SelectedItem '選択されているポート名
-        flowc = ComboBox2.SelectedItem
         ' The same button both connects and disconnects. Closing the port also ends logging, so
         ' the file is not rewritten after disconnect.
         If SerialPort1.IsOpen Then
@@ -159,8 +156,7 @@ Public Class Form1
             'はじめから存在している時刻の名前を付ける(LOGファイル)
             Dim dt As DateTime
             dt = DateTime.Now
-            Dim s1, s2 As String
-            s2 = dt.ToString("yyyy/MM/dd (ddd) HH:mm:ss") 'ファイルに記録するタイトル相当
+            Dim s1 As String
             s1 = dt.ToString("yyyyMMddHHmmss")
 
             ' The default name is the current time as 14 digits, from year down to second, plus
