@@ -156,12 +156,12 @@ Public Class Form1
             'はじめから存在している時刻の名前を付ける(LOGファイル)
             Dim dt As DateTime
             dt = DateTime.Now
-            Dim s1 As String
-            s1 = dt.ToString("yyyyMMddHHmmss")
+            Dim saveTime As String
+            saveTime = dt.ToString("yyyyMMddHHmmss")
 
             ' The default name is the current time as 14 digits, from year down to second, plus
             ' ".log".
-            ofd.FileName = s1 & ".log"
+            ofd.FileName = saveTime & ".log"
             '初期表示するディレクトリを指定する
             ofd.InitialDirectory = ""
             '[ファイルの種類]に表示される選択肢を指定する
